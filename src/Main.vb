@@ -22,6 +22,7 @@ Public Class Main
             result = Registry.ClassesRoot.OpenSubKey("*\shell\MailMyFile")
             If result Is Nothing Then
             Else
+                result.Close()
                 Exit Sub
             End If
             ' Every icon and command value points into Documents\MailMyFile. Keep these paths in
@@ -31,27 +32,27 @@ Public Class Main
             ' A Position value of Bottom asks the shell to put the entry at the bottom of the
             ' menu.
             My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\*\shell\MailMyFile", "Position", "Bottom")
-            My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\*\shell\MailMyFile\command", "", """" + Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile\SendMail.exe" + """" + """%1""")
+            My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\*\shell\MailMyFile\command", "", """" + Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile\SendMail.exe" + """" + " ""%1""")
 
             My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\*\shell\MailMyFileSettings", "", "MailMyFile Settings")
             My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\*\shell\MailMyFileSettings", "icon", Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile\Settings.exe")
             ' An empty Extended value makes the shell show this entry only on Shift+right-click.
             My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\*\shell\MailMyFileSettings", "Extended", "")
             My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\*\shell\MailMyFileSettings", "Position", "Bottom")
-            My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\*\shell\MailMyFileSettings\command", "", """" + Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile\Settings.exe" + """" + """%1""")
+            My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\*\shell\MailMyFileSettings\command", "", """" + Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile\Settings.exe" + """" + " ""%1""")
 
             ' The same two entries are repeated under AllFilesystemObjects, which also covers
             ' folders.
             My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\AllFilesystemObjects\shell\MailMyFile", "", "MailMyFile")
             My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\AllFilesystemObjects\shell\MailMyFile", "icon", Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile\SendMail.exe")
             My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\AllFilesystemObjects\shell\MailMyFile", "Position", "Bottom")
-            My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\AllFilesystemObjects\shell\MailMyFile\command", "", """" + Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile\SendMail.exe" + """" + """%1""")
+            My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\AllFilesystemObjects\shell\MailMyFile\command", "", """" + Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile\SendMail.exe" + """" + " ""%1""")
 
             My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\AllFilesystemObjects\shell\MailMyFileSettings", "", "MailMyFile Settings")
             My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\AllFilesystemObjects\shell\MailMyFileSettings", "icon", Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile\Settings.exe")
             My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\AllFilesystemObjects\shell\MailMyFileSettings", "Extended", "")
             My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\AllFilesystemObjects\shell\MailMyFileSettings", "Position", "Bottom")
-            My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\AllFilesystemObjects\shell\MailMyFileSettings\command", "", """" + Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile\Settings.exe" + """" + """%1""")
+            My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\AllFilesystemObjects\shell\MailMyFileSettings\command", "", """" + Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile\Settings.exe" + """" + " ""%1""")
 
 
             Dim fileName As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile"
@@ -108,19 +109,24 @@ Public Class Main
             Dim result As RegistryKey = My.Computer.Registry.ClassesRoot.OpenSubKey("*\shell\MailMyFile")
             If result Is Nothing Then
             Else
+                result.Close()
                 Call Thread.Sleep(1000)
                 ' The key must be opened writable for DeleteSubKeyTree to work.
                 Dim Key As RegistryKey = Registry.ClassesRoot.OpenSubKey("AllFilesystemObjects\shell", True)
                 ' DeleteSubKeyTree throws if the named subkey does not exist.
                 Key.DeleteSubKeyTree("MailMyFile")
+                Key.Close()
                 Dim oKeySettings As RegistryKey = Registry.ClassesRoot.OpenSubKey("AllFilesystemObjects\shell", True)
                 oKeySettings.DeleteSubKeyTree("MailMyFileSettings")
+                oKeySettings.Close()
 
 
                 Dim KeyShell As RegistryKey = Registry.ClassesRoot.OpenSubKey("*\shell", True)
                 KeyShell.DeleteSubKeyTree("MailMyFile")
+                KeyShell.Close()
                 Dim oKeyShellSettings As RegistryKey = Registry.ClassesRoot.OpenSubKey("*\shell", True)
                 oKeyShellSettings.DeleteSubKeyTree("MailMyFileSettings")
+                oKeyShellSettings.Close()
 
 
                 Directory.Delete(Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile", True)

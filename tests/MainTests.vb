@@ -63,7 +63,11 @@ Public Class MainTests
         Using form As MailMyFile_Setup.Main = ShownForm()
             Assert.Equal(1, Click(form, "btnsetup"))
             Assert.All(Keys, Sub(name) Assert.True(KeyExists(name & "\command"), name))
-            Assert.Equal("""" & Folder & "\SendMail.exe""""%1""", Registry.GetValue("HKEY_CLASSES_ROOT\*\shell\MailMyFile\command", "", Nothing))
+            ' Program and file are two quoted arguments with a space between them.
+            For Each name As String In Keys
+                Dim program As String = If(name.EndsWith("Settings"), "Settings.exe", "SendMail.exe")
+                Assert.Equal("""" & Folder & "\" & program & """ ""%1""", Registry.GetValue("HKEY_CLASSES_ROOT\" & name & "\command", "", Nothing))
+            Next
             For Each program As String In {"SendMail.exe", "Settings.exe"}
                 Assert.True(New FileInfo(Folder & "\" & program).Length > 0, program)
             Next
