@@ -55,9 +55,9 @@ Public Class Main
             My.Computer.Registry.SetValue("HKEY_CLASSES_ROOT\AllFilesystemObjects\shell\MailMyFileSettings\command", "", """" + Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile\Settings.exe" + """" + " ""%1""")
 
 
-            Dim fileName As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile"
+            Dim mainDir As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile"
             ' CreateDirectory does nothing if the folder already exists.
-            Directory.CreateDirectory(fileName)
+            Directory.CreateDirectory(mainDir)
 
             ' Existing copies of both programs are overwritten.
             Module1.SaveToDisk("SendMail.exe", Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile\SendMail.exe")
