@@ -71,7 +71,7 @@ Public Class Main
             MsgBox("MailMyFile has successfully been installed")
         Catch
             MsgBox("There was a problem Installing MailMyFile")
-            Call Application.[Exit]()
+            Call Application.Exit()
         End Try
     End Sub
 
@@ -94,7 +94,7 @@ Public Class Main
             End If
         Catch
             MsgBox("There was a problem locating if application is setup already or not")
-            Call Application.[Exit]()
+            Call Application.Exit()
         End Try
 
     End Sub
@@ -137,7 +137,7 @@ Public Class Main
             End If
         Catch
             MsgBox("There was an error locating files to uninstall")
-            Application.[Exit]()
+            Application.Exit()
         End Try
 
     End Sub
@@ -150,9 +150,9 @@ Public Class Main
         Try
             If btnuninstall.Visible = True Then
                 Process.Start(Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\MailMyFile\Settings.exe")
-                Application.[Exit]()
+                Application.Exit()
             Else
-                Application.[Exit]()
+                Application.Exit()
             End If
         Catch
             MsgBox("There was a problem loading Settings")
